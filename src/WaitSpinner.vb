@@ -1,0 +1,31 @@
+' Holds one shared spinner form. Show builds a new form when the field is empty or disposed, then
+' displays and repaints it. Hide disposes the form and clears the field, so each Show after Hide
+' starts fresh.
+Imports Telerik.WinControls.UI
+Imports TELERIK = Telerik.WinControls
+Public Class WaitSpinner
+    Private Shared f As New WaitSpinner()
+
+    Public Overloads Shared Sub Show(ByVal Owner As Form)
+        If f Is Nothing OrElse f.IsDisposed = True Then
+            f = New WaitSpinner()
+            f.Owner = Owner
+        End If
+        f.Show()
+        f.Refresh()
+    End Sub
+    Public Shared Sub Hide()
+        If f IsNot Nothing Then
+            f.Dispose()
+            f = Nothing
+        End If
+    End Sub
+
+    Private Sub WaitSpinner_Load(sender As Object, e As EventArgs) Handles Me.Load
+
+    End Sub
+
+    Private Sub btnCancel_Click(sender As Object, e As EventArgs)
+        Me.Close()
+    End Sub
+End Class
