@@ -25,7 +25,7 @@ Partial Public Class UcSearchBox
         MyBase.OnCreateControl()
         Me.SetStyle(ControlStyles.UserPaint, True)
     End Sub
-    <ComponentModel.Browsable(False)> _
+    <System.ComponentModel.Browsable(False)> _
    Public ReadOnly Property StandardText() As String
         Get
             ' Hidden from the designer grid and computed entirely by SearchBox; this control adds
@@ -33,7 +33,7 @@ Partial Public Class UcSearchBox
             Return txtSearchBox.StandardText
         End Get
     End Property
-    <ComponentModel.Browsable(False)> _
+    <System.ComponentModel.Browsable(False)> _
     Public ReadOnly Property StandardTextAndDigit() As String
         Get
             Return txtSearchBox.StandardTextAndDigit

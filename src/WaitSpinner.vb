@@ -2,7 +2,6 @@
 ' displays and repaints it. Hide disposes the form and clears the field, so each Show after Hide
 ' starts fresh.
 Imports Telerik.WinControls.UI
-Imports TELERIK = Telerik.WinControls
 Public Class WaitSpinner
     Private Shared f As New WaitSpinner()
 
