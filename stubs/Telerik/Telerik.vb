@@ -40,6 +40,8 @@ Namespace Telerik.WinControls.UI
         Implements System.ComponentModel.ISupportInitialize
 
         Private fDisplayStyle As DisplayStyle = DisplayStyle.ImageAndText
+        Private fImage As Image
+        Private fPainting As Boolean
 
         ''' <summary>Image alone hides the text, Text alone hides the image.</summary>
         Public Property DisplayStyle As DisplayStyle
@@ -48,6 +50,7 @@ Namespace Telerik.WinControls.UI
             End Get
             Set(value As DisplayStyle)
                 fDisplayStyle = value
+                MyBase.Image = If(value = DisplayStyle.Text OrElse value = DisplayStyle.None, Nothing, fImage)
                 Invalidate()
             End Set
         End Property
@@ -61,13 +64,31 @@ Namespace Telerik.WinControls.UI
             End Set
         End Property
 
+        ''' <summary>The image given; the button shows it unless DisplayStyle hides it.</summary>
+        Public Shadows Property Image As Image
+            Get
+                Return fImage
+            End Get
+            Set(value As Image)
+                fImage = value
+                DisplayStyle = fDisplayStyle
+            End Set
+        End Property
+
+        ''' <summary>Reads empty while the button paints and DisplayStyle hides the text.</summary>
+        Public Overrides Property Text As String
+            Get
+                Return If(fPainting AndAlso (fDisplayStyle = DisplayStyle.Image OrElse fDisplayStyle = DisplayStyle.None), "", MyBase.Text)
+            End Get
+            Set(value As String)
+                MyBase.Text = value
+            End Set
+        End Property
+
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
-            Dim text As String = MyBase.Text, image As Image = MyBase.Image
-            If fDisplayStyle = DisplayStyle.Image OrElse fDisplayStyle = DisplayStyle.None Then MyBase.Text = ""
-            If fDisplayStyle = DisplayStyle.Text OrElse fDisplayStyle = DisplayStyle.None Then MyBase.Image = Nothing
+            fPainting = True
             MyBase.OnPaint(e)
-            MyBase.Text = text
-            MyBase.Image = image
+            fPainting = False
         End Sub
 
         Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
@@ -82,6 +103,7 @@ Namespace Telerik.WinControls.UI
 
         ''' <summary>None shows the box alone, without its text.</summary>
         Public Property DisplayStyle As DisplayStyle = DisplayStyle.ImageAndText
+        Private fPainting As Boolean
 
         Public Property CheckAlignment As ContentAlignment
             Get
@@ -101,11 +123,20 @@ Namespace Telerik.WinControls.UI
             End Set
         End Property
 
+        ''' <summary>Reads empty while the box paints and DisplayStyle hides the text.</summary>
+        Public Overrides Property Text As String
+            Get
+                Return If(fPainting AndAlso (DisplayStyle = DisplayStyle.None OrElse DisplayStyle = DisplayStyle.Image), "", MyBase.Text)
+            End Get
+            Set(value As String)
+                MyBase.Text = value
+            End Set
+        End Property
+
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
-            Dim text As String = MyBase.Text
-            If DisplayStyle = DisplayStyle.None OrElse DisplayStyle = DisplayStyle.Image Then MyBase.Text = ""
+            fPainting = True
             MyBase.OnPaint(e)
-            MyBase.Text = text
+            fPainting = False
         End Sub
 
         Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
