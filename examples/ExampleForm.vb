@@ -31,13 +31,11 @@ Public Class ExampleForm
         Add("جدول", Sub() AzTblBox.Show(Table(), "جدول نمونه"))
         Add("صبر", Sub()
                        WaitMessage.Show(Me, "لطفا صبر کنید", "Please wait")
-                       Threading.Thread.Sleep(1500)
-                       WaitMessage.Hide()
+                       Later(AddressOf WaitMessage.Hide)
                    End Sub)
         Add("چرخنده", Sub()
                           WaitSpinner.Show(Me)
-                          Threading.Thread.Sleep(1500)
-                          WaitSpinner.Hide()
+                          Later(AddressOf WaitSpinner.Hide)
                       End Sub)
         Add("اکسل", Sub() ExportExcel.ExportDataTableToExcel(Table(), "نمونه", IO.Path.GetTempPath()))
         Add("به حروف", Sub() result.Text = Tools.Num2Alphabet(amount.Value))
@@ -62,6 +60,16 @@ Public Class ExampleForm
         Dim b As New Button With {.Text = caption, .AutoSize = True}
         AddHandler b.Click, Sub() act()
         panel.Controls.Add(b)
+    End Sub
+
+    ' Runs act after 1.5 s while the message loop goes on, so a shown notice gets painted.
+    Private Shared Sub Later(ByVal act As Action)
+        Dim t As New Windows.Forms.Timer With {.Interval = 1500}
+        AddHandler t.Tick, Sub()
+                               t.Dispose()
+                               act()
+                           End Sub
+        t.Start()
     End Sub
 
     Private Shared Function Table() As DataTable
