@@ -145,6 +145,17 @@ Public Class AccNumber
 			' Formatting 1.1 with the current culture puts the decimal separator at index 1.
 			DecimalSeparator = 1.1.ToString("#.#").Substring(1, 1)
 		End If
+		' Both "/" and "." are mapped to the culture separator before the separator is looked for
+		' and the fraction digits are counted, keeping the caret where it was.
+		Dim caret = SelectionStart
+		If Text.Contains("/") AndAlso DecimalSeparator <> "/" Then 'اگر لوکال دقیق با انگلیسی نباشه
+			Text = Text.Replace("/", DecimalSeparator)
+			SelectionStart = caret
+		End If
+		If Text.Contains(".") AndAlso DecimalSeparator <> "." Then 'اگر لوکال دقیق با انگلیسی نباشه
+			Text = Text.Replace(".", DecimalSeparator)
+			SelectionStart = caret
+		End If
 		' A real TextChanged with a separator present stops here so fraction digits can still be
 		' typed; Validating passes Nothing as sender to force the full reformat.
 		If sender IsNot Nothing AndAlso Text.Contains(DecimalSeparator) Then
@@ -176,14 +187,6 @@ Public Class AccNumber
 
 		Dim res = "0"
 		Try
-			' Both "/" and "." are mapped to the culture separator before parsing.
-			If Text.Contains("/") AndAlso DecimalSeparator <> "/" Then 'اگر لوکال دقیق با انگلیسی نباشه
-				Text = Text.Replace("/", DecimalSeparator)
-			End If
-			If Text.Contains(".") AndAlso DecimalSeparator <> "." Then 'اگر لوکال دقیق با انگلیسی نباشه
-				Text = Text.Replace(".", DecimalSeparator)
-			End If
-
 			' A lone "-" is kept so a negative number can be started; anything else is parsed and
 			' written back with N and count decimals, e.g. "-1234" with count 0 becomes "-1,234"
 			' in a culture that writes the minus first.
@@ -258,18 +261,19 @@ Public Class AccNumber
 			'nothing
 		Else
 			' Any other key is consumed. + and = multiply Value by 1000, * or Shift+8 by 100, each
-			' refused with a beep when Text.Length exceeds MaxLength - 3 or - 2; the caret moves
-			' right 4 or 3, the digits added plus one for a group separator.
+			' refused with a beep when Text.Length exceeds MaxLength - 3 or - 2 or the product
+			' would pass Decimal.MaxValue; the caret moves right 4 or 3, the digits added plus one
+			' for a group separator.
 			Dim i = Me.SelectionStart
 			If e.KeyCode = Keys.Add OrElse e.KeyCode = Keys.Oemplus Then
-				If Text.Length <= Me.MaxLength - 3 Then
+				If Text.Length <= Me.MaxLength - 3 AndAlso Math.Abs(Me.Value) <= Decimal.MaxValue / 1000 Then
 					Me.Value *= 1000
 					i += 4
 				Else
 					Beep()
 				End If
 			ElseIf e.KeyCode = Keys.Multiply OrElse (e.KeyCode = Keys.D8 AndAlso e.Modifiers = Keys.Shift) Then
-				If Text.Length <= Me.MaxLength - 2 Then
+				If Text.Length <= Me.MaxLength - 2 AndAlso Math.Abs(Me.Value) <= Decimal.MaxValue / 100 Then
 					Me.Value *= 100
 					i += 3
 				Else
@@ -397,7 +401,7 @@ Public Class AccNumber2
 	Private _ChangingTextAlign As Boolean = False
 	Public Shared CalcProc As System.Diagnostics.Process
 	''' <summary>
-	''' Filled on the first Validating pass.
+	''' Filled on the first Validating pass or the first read of Value.
 	''' </summary>
 	Private DecimalSeparator As String = ""
 
@@ -412,7 +416,11 @@ Public Class AccNumber2
 
 	Public Overloads Property Value As Decimal
 		Get
-			' Reading Value also rewrites any "." in Text to the culture separator.
+			' Reading Value also rewrites any "." in Text to the culture separator, which is
+			' filled here when no Validating has run yet.
+			If DecimalSeparator = String.Empty Then
+				DecimalSeparator = 1.1.ToString("#.#").Substring(1, 1)
+			End If
 			If Text.Contains(".") AndAlso DecimalSeparator <> "." Then 'اگر لوکال دقیق با انگلیسی نباشه
 				Text = Text.Replace(".", DecimalSeparator)
 			End If
@@ -483,7 +491,7 @@ Public Class AccNumber2
 			Dim i = Me.SelectionStart
 			If e.KeyCode = Keys.Add OrElse e.KeyCode = Keys.Oemplus Then
 				' A refused scaling still consumes the key after the beep.
-				If Text.Length <= Me.MaxLength - 3 Then
+				If Text.Length <= Me.MaxLength - 3 AndAlso Math.Abs(Me.Value) <= Decimal.MaxValue / 1000 Then
 					Me.Value *= 1000
 					i += 4
 					e.Handled = True
@@ -492,7 +500,7 @@ Public Class AccNumber2
 					e.Handled = True
 				End If
 			ElseIf e.KeyCode = Keys.Multiply OrElse (e.KeyCode = Keys.D8 AndAlso e.Modifiers = Keys.Shift) Then
-				If Text.Length <= Me.MaxLength - 2 Then
+				If Text.Length <= Me.MaxLength - 2 AndAlso Math.Abs(Me.Value) <= Decimal.MaxValue / 100 Then
 					Me.Value *= 100
 					i += 3
 					e.Handled = True
@@ -682,12 +690,14 @@ Public Class AccRialLabel
 	End Sub
 
 	''' <summary>
-	''' Only the first character is dropped, and only when it is not a digit: "-1,200" gives "1,200"
-	''' and "(1,200)" gives "1,200)".
+	''' A value in parentheses is copied as a negative number: "(1,200)" gives "-1,200". Otherwise
+	''' only the first character is dropped, and only when it is not a digit: "-1,200" gives "1,200".
 	''' </summary>
 	Private Function ModifyForClipboard(ByVal s As String) As String
 		If String.IsNullOrEmpty(s) Then
 			ModifyForClipboard = s
+		ElseIf s.Length > 2 AndAlso s.StartsWith("(") AndAlso s.EndsWith(")") Then
+			ModifyForClipboard = "-" & s.Substring(1, s.Length - 2)
 		ElseIf Not Char.IsDigit(s.Chars(0)) Then
 			If s.Length > 1 Then
 				ModifyForClipboard = s.Substring(1)
@@ -744,10 +754,10 @@ Public Class AccRialLabel
 	End Property
 
 	''' <summary>
-	''' With Ctrl held, if the shared calculator is running, a + keystroke is sent, or - when Alt is
-	''' also down. The text follows after two 800 ms waits only if it parses as a plain number, so a
-	''' parenthesised negative sends just the operator. Otherwise CALC.EXE is started and sent the
-	''' trimmed text.
+	''' With Ctrl held, if the shared calculator is running, it is activated and sent a + keystroke,
+	''' or - when Alt is also down. The text follows after two 800 ms waits only if it parses as a
+	''' plain number, so a parenthesised negative sends just the operator. Otherwise CALC.EXE is
+	''' started and sent the trimmed text.
 	''' </summary>
 	Private Sub AccRialLabel_DoubleClick(sender As Object, e As EventArgs) Handles Me.DoubleClick
 		If Control.ModifierKeys = Keys.Control Then
@@ -760,6 +770,7 @@ Public Class AccRialLabel
 				CalcProc.Dispose()
 				CalcProc = New Process
 			Else
+				AppActivate(CalcProc.Id)
 				If My.Computer.Keyboard.AltKeyDown Then
 					Tools.MultiBeep()
 					My.Computer.Keyboard.SendKeys("{-}", True)

@@ -106,13 +106,13 @@ Public Class AzMsgBox
             EndOfTag = aStart(k) + aEnd(k)
             ' The range runs past the closing tag. If it also began at or before the opening tag,
             ' both tags lay inside it and its length shrinks by the whole pair. If it began
-            ' between the tags, the length shrinks by 2+2*TagLen.
+            ' between the tags, the length shrinks by the closing tag, 3+TagLen.
             If EndOfTag > j Then
                 ' move ending tags
                 If aStart(k) <= i Then
                     aEnd(k) -= 5 + 2 * TagLen      ' ** EndChar = Pos + Len
                 ElseIf aStart(k) <= j Then
-                    aEnd(k) -= 2 + 2 * TagLen
+                    aEnd(k) -= 3 + TagLen
                 End If
             ElseIf EndOfTag > i Then
                 ' The range ends between the two tags and began at or before the opening tag, so
@@ -535,7 +535,7 @@ Public Class AzMsgBox
     End Function
 
     Public Overloads Shared Function Show(ByVal msg As String, UseRtf As Boolean) As DialogResult
-        Return Show(msg, "دقت نمایید", RightToLeft.Yes, False)
+        Return Show(msg, "دقت نمایید", RightToLeft.Yes, UseRtf)
     End Function
 
 

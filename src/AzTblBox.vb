@@ -87,7 +87,7 @@ Public Class AzTblBox
                     aEnd(k) -= 5 + 2 * TagLen
                 Else
                     If aStart(k) <= j Then
-                        aEnd(k) -= 2 + 2 * TagLen
+                        aEnd(k) -= 3 + TagLen
                     End If
                 End If
             Else
@@ -507,7 +507,7 @@ Public Class AzTblBox
     End Function
 
     Public Shared Shadows Function Show(ByVal msg As String, ByVal UseRtf As Boolean) As System.Windows.Forms.DialogResult
-        Return Show(msg, "دقت نمایید", RightToLeft.Yes, False)
+        Return Show(msg, "دقت نمایید", RightToLeft.Yes, UseRtf)
     End Function
 
     Public Shared Shadows Function Show(ByVal msg As String, ByVal RTL As RightToLeft) As System.Windows.Forms.DialogResult

@@ -81,9 +81,9 @@ Public Class ExportExcel
             End If
             Dim Title As String = dt.TableName
             ' Sheet names are cut to 30 characters, so a 40-character table name keeps only its
-            ' first 30.
+            ' first 30, and characters Excel forbids in them, such as / : [ ], become spaces.
             If Title.Length > 30 Then Title = Title.Substring(0, 30)
-            Dim Sheet As ISheet = workbook.CreateSheet(Title)
+            Dim Sheet As ISheet = workbook.CreateSheet(NPOI.SS.Util.WorkbookUtil.CreateSafeSheetName(Title, " "c))
             Sheet.IsRightToLeft = True
             Dim FontTitle As IFont = workbook.CreateFont()
             FontTitle.FontHeightInPoints = 12
@@ -111,10 +111,9 @@ Public Class ExportExcel
             Dim StyleNumber As ICellStyle = workbook.CreateCellStyle()
             Dim dataFormat As IDataFormat = workbook.CreateDataFormat()
             Dim fistr As NumberFormatInfo = Thread.CurrentThread.CurrentCulture.NumberFormat
-            ' Built from the current culture's currency group separator; with "," the format
-            ' becomes #,#0.##;[RED](#,#0.##);0, so 1234.5 shows 1,234.5, -1234.5 shows a red
-            ' (1,234.5) and zero shows 0.
-            StyleNumber.DataFormat = dataFormat.GetFormat($"#{fistr.CurrencyGroupSeparator}#0.##;[RED](#{fistr.CurrencyGroupSeparator}#0.##);0")
+            ' Excel format codes always take "," for grouping, whatever the culture, and Excel shows
+            ' its own separator: 1234.5 shows 1,234.5, -1234.5 shows a red (1,234.5) and zero 0.
+            StyleNumber.DataFormat = dataFormat.GetFormat("#,#0.##;[RED](#,#0.##);0")
             fistr = Nothing
             StyleNumber.SetFont(FontText)
             Dim StyleDate As ICellStyle = workbook.CreateCellStyle()

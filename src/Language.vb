@@ -24,12 +24,12 @@ Public Class Language
         English
     End Enum
     ''' <summary>
-    ''' The getter reports Persian only when the current layout name equals "fa-IR", and it reports
-    ''' English for every other layout.
+    ''' The getter reports Persian only when the current input language's culture is "fa-IR", and it
+    ''' reports English for every other language.
     ''' </summary>
     Public Shared Property Keyboard() As Keyboards
         Get
-            Dim locale As String = InputLanguage.CurrentInputLanguage.LayoutName
+            Dim locale As String = InputLanguage.CurrentInputLanguage.Culture.Name
             If locale = "fa-IR" Then
                 Return Keyboards.Persian
             Else

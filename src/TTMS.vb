@@ -28,7 +28,7 @@ Public Class TTMS
     ''' <summary>
     ''' Returns True when the copy exists, and False when neither file exists. On the first call,
     ''' when only the source exists, it copies it and returns the result of normalising the copy. If
-    ''' that normalising fails, the copy still exists, so later calls return True.
+    ''' that normalising fails, the copy is deleted, so later calls try again.
     ''' </summary>
     Public Shared Function Exists() As Boolean
         Exists = IO.File.Exists(TTMSFiles)
@@ -38,8 +38,10 @@ Public Class TTMS
                 ' File.Copy does not overwrite, but this branch runs only when the copy is absent.
                 IO.File.Copy(TTMSFile, TTMSFiles)
                 ' Normalisation runs only right after the copy is made. StandardOstanShahr calls
-                ' Exists again, but that inner call finds the copy and goes no further.
+                ' Exists again, but that inner call finds the copy and goes no further. A copy
+                ' that could not be normalised is deleted, so the next call makes it again.
                 Exists = StandardOstanShahr()
+                If Not Exists Then IO.File.Delete(TTMSFiles)
             End If
         End If
     End Function
@@ -54,16 +56,19 @@ Public Class TTMS
                 Dim con As New OleDb.OleDbConnection(ConnStrs)
                 Dim cmd As New OleDb.OleDbCommand("", con)
                 con.Open()
-                cmd.CommandText = "Select * from KalaType"
-                Dim dr As OleDb.OleDbDataReader = cmd.ExecuteReader
-                While dr.Read
-                    If dr.GetInt32(0) > 0 Then cbObjects.Add(dr.GetString(1))
-                End While
-                ' The prompt entry is appended after the data, so it is the last item on success.
-                ' On failure the list holds only the not-found text or the error text.
-                cbObjects.Add("انتخاب کنید")
-                con.Close()
-                Return True
+                Try
+                    cmd.CommandText = "Select * from KalaType"
+                    Dim dr As OleDb.OleDbDataReader = cmd.ExecuteReader
+                    While dr.Read
+                        If dr.GetInt32(0) > 0 Then cbObjects.Add(dr.GetString(1))
+                    End While
+                    ' The prompt entry is appended after the data, so it is the last item on
+                    ' success. On failure the list holds only the not-found text or the error text.
+                    cbObjects.Add("انتخاب کنید")
+                    Return True
+                Finally
+                    con.Close()
+                End Try
             Else
                 cbObjects.Add(MDBFileNotFound)
                 Return False
@@ -175,14 +180,17 @@ Public Class TTMS
                 Dim con As New OleDb.OleDbConnection(ConnStrs)
                 Dim cmd As New OleDb.OleDbCommand("", con)
                 con.Open()
-                cmd.CommandText = "Select [Zone].[OstanCode], [Zone].[Ostan] from [Zone] group by [Zone].[OstanCode], [Zone].[Ostan] Order By [Zone].[Ostan]"
-                Dim dr As OleDb.OleDbDataReader = cmd.ExecuteReader
-                While dr.Read
-                    If dr.GetInt32(0) > 0 Then cbObjects.Add(dr.GetString(1))
-                End While
-                con.Close()
-                cbObjects.Add("انتخاب کنید")
-                Return True
+                Try
+                    cmd.CommandText = "Select [Zone].[OstanCode], [Zone].[Ostan] from [Zone] group by [Zone].[OstanCode], [Zone].[Ostan] Order By [Zone].[Ostan]"
+                    Dim dr As OleDb.OleDbDataReader = cmd.ExecuteReader
+                    While dr.Read
+                        If dr.GetInt32(0) > 0 Then cbObjects.Add(dr.GetString(1))
+                    End While
+                    cbObjects.Add("انتخاب کنید")
+                    Return True
+                Finally
+                    con.Close()
+                End Try
             Else
                 cbObjects.Add(MDBFileNotFound)
                 Return False
@@ -204,15 +212,18 @@ Public Class TTMS
                 Dim con As New OleDb.OleDbConnection(ConnStrs)
                 Dim cmd As New OleDb.OleDbCommand("", con)
                 con.Open()
-                cmd.CommandText = "Select [Zone].[ShahrCode], [Zone].[Shahr] from [Zone] where [Zone].[Ostan] = ? and ([Zone].[ShahrCode])<>([Zone].[OstanCode]*100000) Order By [Zone].[Shahr]"
-                cmd.Parameters.AddWithValue("@Ostan", If(Ostan, ""))
-                Dim dr As OleDb.OleDbDataReader = cmd.ExecuteReader
-                While dr.Read
-                    If dr.GetDecimal(0) > 0 Then cbObjects.Add(dr.GetString(1))
-                End While
-                con.Close()
-                cbObjects.Add("انتخاب کنید")
-                Return True
+                Try
+                    cmd.CommandText = "Select [Zone].[ShahrCode], [Zone].[Shahr] from [Zone] where [Zone].[Ostan] = ? and ([Zone].[ShahrCode])<>([Zone].[OstanCode]*100000) Order By [Zone].[Shahr]"
+                    cmd.Parameters.AddWithValue("@Ostan", If(Ostan, ""))
+                    Dim dr As OleDb.OleDbDataReader = cmd.ExecuteReader
+                    While dr.Read
+                        If dr.GetDecimal(0) > 0 Then cbObjects.Add(dr.GetString(1))
+                    End While
+                    cbObjects.Add("انتخاب کنید")
+                    Return True
+                Finally
+                    con.Close()
+                End Try
             Else
                 cbObjects.Add(MDBFileNotFound)
                 Return False
@@ -452,14 +463,17 @@ Public Class TTMS
                 Dim con As New OleDb.OleDbConnection(ConnStrs)
                 Dim cmd As New OleDb.OleDbCommand("", con)
                 con.Open()
-                cmd.CommandText = "Select [Zone].[ShahrCode], [Zone].[Shahr]+'\'+[Zone].[Ostan] from [Zone] where ([Zone].[ShahrCode])<>([Zone].[OstanCode]*100000) Order By [Zone].[Shahr]"
-                Dim dr As OleDb.OleDbDataReader = cmd.ExecuteReader
-                While dr.Read
-                    If dr.GetDecimal(0) > 0 Then cbObjects.Add(dr.GetString(1))
-                End While
-                con.Close()
-                cbObjects.Add("انتخاب کنید")
-                Return True
+                Try
+                    cmd.CommandText = "Select [Zone].[ShahrCode], [Zone].[Shahr]+'\'+[Zone].[Ostan] from [Zone] where ([Zone].[ShahrCode])<>([Zone].[OstanCode]*100000) Order By [Zone].[Shahr]"
+                    Dim dr As OleDb.OleDbDataReader = cmd.ExecuteReader
+                    While dr.Read
+                        If dr.GetDecimal(0) > 0 Then cbObjects.Add(dr.GetString(1))
+                    End While
+                    cbObjects.Add("انتخاب کنید")
+                    Return True
+                Finally
+                    con.Close()
+                End Try
             Else
                 cbObjects.Add(MDBFileNotFound)
                 Return False
@@ -484,24 +498,28 @@ Public Class TTMS
                 ' Both connections stay open together, because the reader walks the source while
                 ' each update runs on the copy.
                 con.Open()
-                cons.Open()
-                cmd.CommandText = "Select [Zone].[ShahrCode], [Zone].[OstanCode], [Zone].[Shahr], [Zone].[Ostan] from [Zone]"
-                Dim dr As OleDb.OleDbDataReader = cmd.ExecuteReader
-                While dr.Read
-                    ' The codes are concatenated into the WHERE clause, while the names go in as
-                    ' parameters.
-                    cmds.CommandText = "update [Zone] set [Zone].[Shahr]=?, [Zone].[Ostan]=? where [Zone].[ShahrCode]=" & dr.GetDecimal(0) & " AND [Zone].[OstanCode]=" & dr.GetInt32(1)
-                    ' The one command is reused for every row, so old parameters must be cleared.
-                    ' Otherwise the positional markers would keep binding the first row's names.
-                    cmds.Parameters.Clear()
-                    cmds.Parameters.AddWithValue("@Shahr", dr.GetString(2).StandardText().Replace("  ", " ").Replace("  ", " "))
-                    cmds.Parameters.AddWithValue("@Ostan", dr.GetString(3).StandardText().Replace("  ", " ").Replace("  ", " "))
-                    ' A row with no counterpart in the copy updates nothing and raises no error.
-                    cmds.ExecuteNonQuery()
-                End While
-                con.Close()
-                cons.Close()
-                Return True
+                Try
+                    cons.Open()
+                    cmd.CommandText = "Select [Zone].[ShahrCode], [Zone].[OstanCode], [Zone].[Shahr], [Zone].[Ostan] from [Zone]"
+                    Dim dr As OleDb.OleDbDataReader = cmd.ExecuteReader
+                    While dr.Read
+                        ' The codes are concatenated into the WHERE clause, while the names go in as
+                        ' parameters.
+                        cmds.CommandText = "update [Zone] set [Zone].[Shahr]=?, [Zone].[Ostan]=? where [Zone].[ShahrCode]=" & dr.GetDecimal(0) & " AND [Zone].[OstanCode]=" & dr.GetInt32(1)
+                        ' The one command is reused for every row, so old parameters must be
+                        ' cleared. Otherwise the positional markers would keep binding the first
+                        ' row's names.
+                        cmds.Parameters.Clear()
+                        cmds.Parameters.AddWithValue("@Shahr", dr.GetString(2).StandardText().Replace("  ", " ").Replace("  ", " "))
+                        cmds.Parameters.AddWithValue("@Ostan", dr.GetString(3).StandardText().Replace("  ", " ").Replace("  ", " "))
+                        ' A row with no counterpart in the copy updates nothing and raises no error.
+                        cmds.ExecuteNonQuery()
+                    End While
+                    Return True
+                Finally
+                    con.Close()
+                    cons.Close()
+                End Try
             Else
                 Return False
             End If

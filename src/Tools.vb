@@ -435,9 +435,10 @@ Public Class Tools
             ' Group separators are removed so that typed input such as 1,234+5 reads as plain
             ' numbers in the expression.
             s = s.Replace(My.Application.Culture.NumberFormat.NumberGroupSeparator, "")
-            ' When no point is present, one is appended to the end of the expression; the overflow
-            ' hint below reflects that integer-only expressions can overflow Int32.
-            If Not s.Contains(".") Then s += "."
+            ' When no point is present, one is appended to the end of the expression unless it ends
+            ' in a closing parenthesis, where a point is no number; the overflow hint below reflects
+            ' that integer-only expressions can overflow Int32.
+            If Not s.Contains(".") AndAlso Not s.EndsWith(")") Then s += "."
             s = s.Replace("/00", "")
             ' The expression column makes the DataTable evaluate s when the row is read; bad
             ' syntax or unknown names raise the exceptions caught below.

@@ -3,8 +3,8 @@
 ' input. Typing in the inner field raises the control's own TextChanged event with an empty
 ' MyTextChangedEvent argument. The clear button empties the field, and the context menu's clear
 ' item reuses that button, so both routes clear the field the same way. The sorted-columns flag
-' lives only in the check box, which the menu item writes to. ShowAdvance shows or hides the help
-' button and the check box together.
+' lives only in the check box, which the menu item writes to and whose changes tick the item.
+' ShowAdvance shows or hides the help button and the check box together.
 Imports Telerik.WinControls.UI
 Imports System.Windows.Forms
 Imports System.Drawing
@@ -198,6 +198,12 @@ Partial Public Class UcSearchBox
         ' example, if the item is unchecked, one click makes Checked True, and this line then
         ' checks cbOnSorted.
         cbOnSorted.Checked = miOnSorted.Checked
+    End Sub
+
+    Private Sub cbOnSorted_CheckedChanged(sender As Object, e As EventArgs) Handles cbOnSorted.CheckedChanged
+        ' Keeps the menu item's tick in step when the check box is ticked directly or through
+        ' OnSorted.
+        miOnSorted.Checked = cbOnSorted.Checked
     End Sub
 
     Private Sub miClear_Click(sender As Object, e As EventArgs) Handles miClear.Click

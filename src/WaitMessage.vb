@@ -1,5 +1,6 @@
 ' Keeps one shared notice that each Show reuses, or rebuilds after Hide or the cancel button
-' disposes it; Load then sizes, centres and picks its font on each new instance's first showing.
+' disposes it, showing the second-language line only when there is one; Load then sizes, centres
+' and picks its font on each new instance's first showing.
 Public Class WaitMessage
   ' instance
   Private Shared f As New WaitMessage
@@ -12,6 +13,7 @@ Public Class WaitMessage
     If f Is Nothing OrElse f.IsDisposed Then f = New WaitMessage()
     f.lblText.Text = Message
     f.lblLatin.Text = LatMessage
+    f.lblLatin.Visible = (LatMessage.Trim.Length > 0)
     f.Owner = Owner
     f.Show()
     ' Refresh paints the notice now, even while the caller keeps the UI thread busy.
@@ -24,6 +26,7 @@ Public Class WaitMessage
     If f Is Nothing OrElse f.IsDisposed Then f = New WaitMessage()
     f.lblText.Text = Message
     f.lblLatin.Text = LatMessage
+    f.lblLatin.Visible = (LatMessage.Trim.Length > 0)
     f.Show()
     f.Refresh()
   End Sub

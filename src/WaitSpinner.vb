@@ -1,6 +1,6 @@
-' Holds one shared spinner form. Show builds a new form when the field is empty or disposed, then
-' displays and repaints it. Hide disposes the form and clears the field, so each Show after Hide
-' starts fresh.
+' Holds one shared spinner form. Show builds a new form when the field is empty or disposed, gives
+' it the caller's form as owner, then displays and repaints it. Hide disposes the form and clears
+' the field, so each Show after Hide starts fresh.
 Imports Telerik.WinControls.UI
 Public Class WaitSpinner
     Private Shared f As New WaitSpinner()
@@ -8,8 +8,8 @@ Public Class WaitSpinner
     Public Overloads Shared Sub Show(ByVal Owner As Form)
         If f Is Nothing OrElse f.IsDisposed = True Then
             f = New WaitSpinner()
-            f.Owner = Owner
         End If
+        f.Owner = Owner
         f.Show()
         f.Refresh()
     End Sub

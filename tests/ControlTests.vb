@@ -39,6 +39,11 @@ Public Class ControlTests
         box.Value = 2500.5D
         box.Validate()
         Assert.AreEqual(2500.5D, box.Value)
+        box.Text = "12/"
+        Assert.AreEqual("12.", box.Text)
+        box.Text = "12/5"
+        box.Validate()
+        Assert.AreEqual(12.5D, box.Value)
     End Sub
 
     <Test>
@@ -69,6 +74,8 @@ Public Class ControlTests
     <Test>
     Public Sub Amount2AndCurrencyReformat()
         Dim box As New Amount2()
+        box.Text = "12.5"
+        Assert.AreEqual(12.5D, box.Value)
         box.Text = "1234.50"
         Assert.AreEqual("1234.50", box.Text)
         Assert.IsFalse(box.Validate())
@@ -90,7 +97,7 @@ Public Class ControlTests
         Assert.AreEqual("(1,234.5)", lbl.Text)
         lbl.SelectAll()
         lbl.Copy()
-        Assert.AreEqual("1,234.5)", Clipboard.GetText())
+        Assert.AreEqual("-1,234.5", Clipboard.GetText())
     End Sub
 
     <Test>

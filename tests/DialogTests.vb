@@ -14,6 +14,9 @@ Public Class DialogTests
         Dim shown = Answer("btn2")
         AzMsgBox.Show("ساده <RED>قرمز</RED> و <B>پررنگ</B>", "عنوان")
         StringAssert.Contains("ساده قرمز و پررنگ", shown())
+        shown = Answer("btn2")
+        AzMsgBox.Show("b bold\b0  plain", True)
+        StringAssert.StartsWith("bold plain", shown())
     End Sub
 
     <Test>
@@ -57,12 +60,20 @@ Public Class DialogTests
 
     <Test>
     Public Sub WaitFormsShowAndHide()
+        WaitMessage.Show("لطفا صبر کنید")
         WaitMessage.Show("لطفا صبر کنید", "Please wait")
-        Assert.IsTrue(Application.OpenForms.OfType(Of WaitMessage).Single.Visible)
+        Dim notice = Application.OpenForms.OfType(Of WaitMessage).Single
+        Assert.IsTrue(notice.Visible)
+        Assert.IsTrue(Find(Of Label)(notice, "lblLatin").Visible)
         WaitMessage.Hide()
+        Dim owner As New Form()
         WaitSpinner.Show(Nothing)
-        Assert.IsTrue(Application.OpenForms.OfType(Of WaitSpinner).Single.Visible)
+        WaitSpinner.Show(owner)
+        Dim spinner = Application.OpenForms.OfType(Of WaitSpinner).Single
+        Assert.IsTrue(spinner.Visible)
+        Assert.AreSame(owner, spinner.Owner)
         WaitSpinner.Hide()
+        owner.Dispose()
         Assert.IsEmpty(Application.OpenForms.OfType(Of WaitMessage))
         Assert.IsEmpty(Application.OpenForms.OfType(Of WaitSpinner))
     End Sub

@@ -54,6 +54,7 @@ Public Class HelperTests
     Public Sub CalcFloatComputesOrReports()
         Assert.AreEqual("7.5", Tools.CalcFloat("1,500*5/1000"))
         Dim shown = Answer("btn2")
+        Assert.AreEqual("14", Tools.CalcFloat("2*(3+4)"))
         Assert.AreEqual("2+*.", Tools.CalcFloat("2+*"))
         StringAssert.Contains("غیر قابل شناسایی", shown())
         shown = Answer("btn2")
@@ -105,6 +106,19 @@ Public Class HelperTests
             End Using
         Next
         Dim shown = Answer("btn2")
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Dim named = Table()
+        named.TableName = "T/1:[2]"
+        Dim xlsx = Path.Combine(dir, "n.xlsx")
+        Dim written = CBool(export.Invoke(Nothing, New Object() {xlsx, named}))
+        Threading.Thread.CurrentThread.CurrentCulture = culture
+        Assert.IsTrue(written)
+        Using s = IO.File.OpenRead(xlsx)
+            Dim sheet = NPOI.SS.UserModel.WorkbookFactory.Create(s).GetSheetAt(0)
+            Assert.AreEqual("T 1  2 ", sheet.SheetName)
+            Assert.AreEqual("#,#0.##;[RED](#,#0.##);0", sheet.GetRow(1).GetCell(1).CellStyle.GetDataFormatString())
+        End Using
         Dim xml = Path.Combine(dir, "t.xml")
         Assert.IsTrue(ExportExcel.ExportXML(xml, Table()))
         Dim back As New DataSet()
