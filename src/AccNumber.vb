@@ -120,10 +120,10 @@ Public Class AccNumber
 		Select Case m.Msg
 			Case &H100
 				Select Case m.WParam.ToInt32
-					Case 37
-						m.WParam = New IntPtr(39)
-					Case 39
-						m.WParam = New IntPtr(37)
+					Case Keys.Left
+						m.WParam = New IntPtr(Keys.Right)
+					Case Keys.Right
+						m.WParam = New IntPtr(Keys.Left)
 				End Select
 		End Select
 		Return MyBase.ProcessKeyEventArgs(m)
@@ -135,9 +135,9 @@ Public Class AccNumber
 		Dim str = Language.ReversNumFromStandardText(Text)
 		If str <> Me.Text Then
 			Dim sl = SelectionStart
-			Dim NetLen = Text.Length
+			Dim OldLength = Text.Length
 			Me.Text = str
-			sl += (Text.Length - NetLen)
+			sl += (Text.Length - OldLength)
 			SelectionStart = sl
 		End If
 
@@ -240,15 +240,15 @@ Public Class AccNumber
 	Private Sub AccNumber_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
 		' Digits without modifiers, numpad digits, both separator keys, editing and navigation
 		' keys pass through. P is always consumed and opens the calculator only when Ctrl is held.
-		If (CInt(e.KeyCode) >= Keys.D0 AndAlso CInt(e.KeyCode) <= Keys.D9 AndAlso e.Modifiers = Keys.None) OrElse
-		(CInt(e.KeyCode) >= Keys.NumPad0 AndAlso CInt(e.KeyCode) <= Keys.NumPad9) OrElse
+		If (e.KeyCode >= Keys.D0 AndAlso e.KeyCode <= Keys.D9 AndAlso e.Modifiers = Keys.None) OrElse
+		(e.KeyCode >= Keys.NumPad0 AndAlso e.KeyCode <= Keys.NumPad9) OrElse
 		e.KeyCode = Keys.Decimal OrElse e.KeyCode = Keys.Divide OrElse
 		e.KeyCode = Keys.OemPeriod OrElse e.KeyCode = Keys.OemQuestion OrElse
 		e.KeyCode = Keys.Back OrElse e.KeyCode = Keys.Delete OrElse
 		e.KeyCode = Keys.Left OrElse e.KeyCode = Keys.Right OrElse
 		e.KeyCode = Keys.Home OrElse e.KeyCode = Keys.End OrElse e.KeyCode = Keys.P Then
 			If e.KeyCode = Keys.P Then
-				ShowCalcultor()
+				ShowCalculator()
 				e.Handled = True
 				BypassKey = True
 			Else
@@ -336,7 +336,7 @@ Public Class AccNumber
 	''' shared calculator is still running it is activated and sent the box's full text; otherwise a
 	''' new CALC.EXE is started through the shell.
 	''' </summary>
-	Private Sub ShowCalcultor()
+	Private Sub ShowCalculator()
 		If Control.ModifierKeys = Keys.Control Then
 			Dim str = Text.Trim
 			If str.StartsWith("(") Then
@@ -449,10 +449,10 @@ Public Class AccNumber2
 		Select Case m.Msg
 			Case &H100
 				Select Case m.WParam.ToInt32
-					Case 37
-						m.WParam = New IntPtr(39)
-					Case 39
-						m.WParam = New IntPtr(37)
+					Case Keys.Left
+						m.WParam = New IntPtr(Keys.Right)
+					Case Keys.Right
+						m.WParam = New IntPtr(Keys.Left)
 				End Select
 		End Select
 		Return MyBase.ProcessKeyEventArgs(m)
@@ -474,15 +474,15 @@ Public Class AccNumber2
 	''' reach the box.
 	''' </summary>
 	Private Sub AccNumber_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
-		If (CInt(e.KeyCode) >= Keys.D0 AndAlso CInt(e.KeyCode) <= Keys.D9 AndAlso e.Modifiers = Keys.None) OrElse
-		(CInt(e.KeyCode) >= Keys.NumPad0 AndAlso CInt(e.KeyCode) <= Keys.NumPad9) OrElse
+		If (e.KeyCode >= Keys.D0 AndAlso e.KeyCode <= Keys.D9 AndAlso e.Modifiers = Keys.None) OrElse
+		(e.KeyCode >= Keys.NumPad0 AndAlso e.KeyCode <= Keys.NumPad9) OrElse
 		e.KeyCode = Keys.Decimal OrElse e.KeyCode = Keys.Divide OrElse
 		e.KeyCode = Keys.OemPeriod OrElse e.KeyCode = Keys.OemQuestion OrElse
 		e.KeyCode = Keys.Back OrElse e.KeyCode = Keys.Delete OrElse
 		e.KeyCode = Keys.Left OrElse e.KeyCode = Keys.Right OrElse
 		e.KeyCode = Keys.Home OrElse e.KeyCode = Keys.End OrElse e.KeyCode = Keys.P Then
 			If e.KeyCode = Keys.P Then
-				ShowCalcultor()
+				ShowCalculator()
 				e.Handled = True
 			Else
 				e.Handled = False
@@ -559,7 +559,7 @@ Public Class AccNumber2
 	''' <summary>
 	''' Same calculator hand-off as in AccNumber, using this class's own shared process.
 	''' </summary>
-	Private Sub ShowCalcultor()
+	Private Sub ShowCalculator()
 		If Control.ModifierKeys = Keys.Control Then
 			Dim str = Text.Trim
 			If str.StartsWith("(") Then
@@ -639,7 +639,6 @@ Public Class AccNumber2
 
 		' The caret shifts by the change in length, clamped at 0.
 		If Text <> res Then
-			count = Text.Length
 			i += res.Length - Text.Length
 			Text = res
 			If i < 0 Then i = 0
