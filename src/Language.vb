@@ -66,21 +66,16 @@ Public Class Language
     ''' like '%reza%'".
     ''' </summary>
     Public Shared Function MakeExactFilterString(ByVal sFiled As String, ByVal sValue As String, ByVal FromStart As Boolean, ByVal Separator As String) As String
-        Dim BlankFields, BlankField As String
-
         ' Split treats every character of Separator as a delimiter, so ",;" splits on either
         ' character, and an empty separator falls back to a space.
         If Separator = String.Empty Then
             Separator = " "
         End If
-        BlankFields = sValue
         ' sValue must not be Nothing, because Split is called on it directly.
-        Dim Names() As String = BlankFields.Split(Separator.ToCharArray)
+        Dim Names() As String = sValue.Split(Separator.ToCharArray)
         Dim Filter As String = String.Empty
         For Each name As String In Names
-            BlankField = name
-
-            Select Case BlankField.Length
+            Select Case name.Length
                 ' Empty pieces come from leading or doubled separators. They add no clause but
                 ' switch prefix matching off, so " ali" yields "Name like '%ali%'".
                 Case Is <= 0
@@ -96,9 +91,9 @@ Public Class Language
                     If FromStart Then
                         ' Doubling single quotes keeps an apostrophe inside the quoted literal, so
                         ' "o'neil" becomes 'o''neil%'.
-                        Filter = Filter & sFiled & " like '" & BlankField.Replace("'", "''") & "%'"
+                        Filter = Filter & sFiled & " like '" & name.Replace("'", "''") & "%'"
                     Else
-                        Filter = Filter & sFiled & " like '%" & BlankField.Replace("'", "''") & "%'"
+                        Filter = Filter & sFiled & " like '%" & name.Replace("'", "''") & "%'"
                     End If
             End Select
         Next
@@ -111,8 +106,6 @@ Public Class Language
     ''' Equal can request one exact comparison.
     ''' </summary>
     Public Shared Function MakeFilterString(ByVal sFiled As String, ByVal sValue As String, ByVal FromStart As Boolean, ByVal Separator As String, Optional Equal As Boolean = False) As String
-        Dim BlankFields, BlankField As String
-
         If Separator = String.Empty Then
             Separator = " "
         End If
@@ -121,19 +114,15 @@ Public Class Language
         ' In Equal mode the value is not split. All spaces are removed, so "ali reza" gives "Name
         ' = 'alireza'", and an empty value gives "Name = ''".
         If Equal Then
-            BlankFields = sValue
-            BlankFields = RemoveSpace(BlankFields)
-            Filter = Filter + String.Format("{0} = '{1}'", sFiled, BlankFields.Replace("'", "''"))
+            Filter = Filter + String.Format("{0} = '{1}'", sFiled, RemoveSpace(sValue).Replace("'", "''"))
         Else
-            BlankFields = sValue
-            Dim Names() As String = BlankFields.Split(Separator.ToCharArray)
+            Dim Names() As String = sValue.Split(Separator.ToCharArray)
             For Each name As String In Names
-                BlankField = name
                 ' A term made only of removed marks becomes empty here and is skipped like an
                 ' empty piece, which also turns off prefix matching.
-                BlankField = RemoveSpace(BlankField)
+                Dim Term As String = RemoveSpace(name)
 
-                Select Case BlankField.Length
+                Select Case Term.Length
                     Case Is <= 0
                         FromStart = False
                     Case Else
@@ -143,9 +132,9 @@ Public Class Language
                         End If
 
                         If FromStart Then
-                            Filter = Filter & sFiled & String.Format(" like '{0}%'", BlankField.Replace("'", "''"))
+                            Filter = Filter & sFiled & String.Format(" like '{0}%'", Term.Replace("'", "''"))
                         Else
-                            Filter = Filter & sFiled & String.Format(" like '%{0}%'", BlankField.Replace("'", "''"))
+                            Filter = Filter & sFiled & String.Format(" like '%{0}%'", Term.Replace("'", "''"))
                         End If
                 End Select
             Next
@@ -164,7 +153,6 @@ Public Class Language
         Dim NewString As String = ""
 
         charArray = sValue.ToCharArray
-        NewString = ""
         For i As Integer = 0 To charArray.Length - 1
             Select Case charArray(i)
                 ' Every character listed here is dropped: tab, space, 173, 727, the tatweel 1600
@@ -192,7 +180,6 @@ Public Class Language
         Dim NewString As String = ""
 
         charArray = sValue.ToCharArray
-        NewString = ""
         For i As Integer = 0 To charArray.Length - 1
             Select Case charArray(i)
                 Case ChrW(1740)
@@ -251,10 +238,8 @@ Public Class Language
     Public Shared Function StandardNumber(ByVal sValue As String) As String
         Dim charArray() As Char
         Dim NewString As String = ""
-        Dim Output As String = ""
 
         charArray = sValue.ToCharArray
-        NewString = ""
         For i As Integer = 0 To charArray.Length - 1
             Select Case charArray(i)
                 Case Chr(48)
@@ -306,9 +291,7 @@ Public Class Language
         ' handled by an earlier stage is not seen by a later stage.
         Dim charArray() As Char
         Dim NewString As String = ""
-        Dim Output As String = ""
         charArray = sValue.ToCharArray
-        NewString = ""
         For i As Integer = 0 To charArray.Length - 1
             Select Case charArray(i)
                 ' Percent signs become 1642 before the ForSelect stage, so a typed "%" leaves as
@@ -455,9 +438,7 @@ Public Class Language
         ' True becomes 1603 followed by "۱".
         Dim charArray() As Char
         Dim NewString As String = ""
-        Dim Output As String = ""
         charArray = sValue.ToCharArray
-        NewString = ""
         For i As Integer = 0 To charArray.Length - 1
             Select Case charArray(i)
                 Case ChrW(8206)
@@ -512,9 +493,7 @@ Public Class Language
 
         Dim charArray() As Char
         Dim NewString As String = ""
-        Dim Output As String = ""
         charArray = sValue.ToCharArray
-        NewString = ""
         For i As Integer = 0 To charArray.Length - 1
             Select Case charArray(i)
                 Case ChrW(8206)
@@ -566,9 +545,7 @@ Public Class Language
     Public Shared Function ReverseStandardText(sValue As String) As String
         Dim charArray() As Char
         Dim NewString As String = ""
-        Dim Output As String = ""
         charArray = sValue.ToCharArray
-        NewString = ""
         For i As Integer = 0 To charArray.Length - 1
             Select Case charArray(i)
                 Case ChrW(1610)
@@ -619,9 +596,8 @@ Public Class Language
             Return sValue
         End If
         Dim charArray() As Char
-        Dim NewString As String = "", i2 As Integer
+        Dim NewString As String = "", CharCode As Integer
         charArray = sValue.ToCharArray
-        NewString = ""
         For i As Integer = 0 To charArray.Length - 1
             Select Case charArray(i)
                 Case ChrW(173)
@@ -649,9 +625,9 @@ Public Class Language
                 Case Else
                     ' Code points 0x30 to 0x39 are ASCII digits, which are appended as the same
                     ' character. Every other character is copied unchanged.
-                    i2 = AscW(charArray(i).ToString)
-                    If &H30 <= i2 AndAlso i2 <= &H39 Then
-                        NewString &= ChrW(i2)
+                    CharCode = AscW(charArray(i))
+                    If &H30 <= CharCode AndAlso CharCode <= &H39 Then
+                        NewString &= ChrW(CharCode)
                     Else
 
                         NewString &= charArray(i)
