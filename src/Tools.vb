@@ -123,10 +123,10 @@ Public Class Tools
         Dim Threshold As Integer = 105
         ' Weighted brightness of the background with weights 0.299, 0.587 and 0.114. White gives
         ' 255, and pure red gives 76.245, which rounds to 76.
-        Dim bgDelta As Integer = Convert.ToInt32((bg.R * 0.299) + (bg.G * 0.587) + (bg.B * 0.114))
+        Dim Brightness As Integer = Convert.ToInt32((bg.R * 0.299) + (bg.G * 0.587) + (bg.B * 0.114))
         ' Black is chosen when the brightness is above 150, that is when 255 minus it falls below
         ' 105. Yellow (255,255,0) scores 226 and gets black; pure red scores 76 and gets white.
-        Return CType(IIf((255 - bgDelta < Threshold), Color.Black, Color.White), Color)
+        Return If(255 - Brightness < Threshold, Color.Black, Color.White)
     End Function
 
 
@@ -199,26 +199,26 @@ Public Class Tools
             Dim S As String = ""
             ' Groups arrive least significant first, and each later group is put in front of the
             ' text already built.
-            Dim n As TripletCollection = [Break](Num)
-            Dim M As Integer = 0
-            For Each i As Triplet In n
-                ' An all-zero group adds nothing, but M still advances. So 1000005 yields the
+            Dim Groups As TripletCollection = [Break](Num)
+            Dim Scale As Integer = 0
+            For Each Group As Triplet In Groups
+                ' An all-zero group adds nothing, but Scale still advances. So 1000005 yields the
                 ' words for one million and five, with no thousand part.
-                If i.GetEquivalent <> "" Then
+                If Group.GetEquivalent <> "" Then
 
                     If S = String.Empty Then
-                        S = i.GetEquivalent & TMB(M) & S
+                        S = Group.GetEquivalent & TMB(Scale) & S
                     Else
                         ' For 1005 the first group gives the word for five; the second then gives
                         ' the word for one, the thousand suffix and the conjunction in front of
                         ' it.
-                        S = i.GetEquivalent & TMB(M) & " و " & S
+                        S = Group.GetEquivalent & TMB(Scale) & " و " & S
                     End If
 
                 End If
-                M += 1
+                Scale += 1
                 ' Capping at 4 makes the sixth and later groups reuse the largest suffix.
-                If M > 4 Then M = 4
+                If Scale > 4 Then Scale = 4
             Next
             ' The words describe the rounded value; an ellipsis marks that a fractional part was
             ' dropped.
@@ -387,8 +387,8 @@ Public Class Tools
     Public Shared Function AllIsDigit(ByVal s As String) As Boolean
         ' An empty string returns True. Char.IsDigit also accepts Unicode decimal digits of other
         ' scripts, such as Persian digits.
-        For Each astr As Char In s.ToCharArray
-            If Not Char.IsDigit(astr) Then
+        For Each ch As Char In s
+            If Not Char.IsDigit(ch) Then
                 Return False
             End If
         Next
@@ -399,9 +399,9 @@ Public Class Tools
     ''' Is all chars digit Or Slash(/)
     ''' </summary>
     Public Shared Function AllIsDigitOrSlash(ByVal s As String) As Boolean
-        For Each astr As Char In s.ToCharArray
+        For Each ch As Char In s
             ' Allows only digits and slashes, so 12/3 passes; an empty string returns True.
-            If Not (Char.IsDigit(astr) OrElse astr = "/") Then
+            If Not (Char.IsDigit(ch) OrElse ch = "/") Then
                 Return False
             End If
         Next
@@ -420,9 +420,6 @@ Public Class Tools
         FileName = FileName.Replace("<", "")
         FileName = FileName.Replace(">", "")
         FileName = FileName.Replace("|", "")
-        FileName = FileName.Replace("/", "")
-        FileName = FileName.Replace("/", "")
-        FileName = FileName.Replace("/", "")
         Return FileName
     End Function
     ''' <summary>
@@ -442,7 +439,7 @@ Public Class Tools
             s = s.Replace("/00", "")
             ' The expression column makes the DataTable evaluate s when the row is read; bad
             ' syntax or unknown names raise the exceptions caught below.
-            DT.Columns.Add(New DataColumn("calc", System.Type.GetType("System.Decimal"), s))
+            DT.Columns.Add(New DataColumn("calc", GetType(Decimal), s))
             Dim dr As DataRow = DT.NewRow
             DT.Rows.Add(dr)
             Dim r As String = CDec(DT.Rows(0).Item("calc")).ToString("N10") '' Format and Round 10 digits after (.) char
