@@ -9,17 +9,17 @@ Imports System.Data.OleDb
 
 Public Class TTMS
     ''' <summary>
-    ''' Both database paths sit beside the executable: TTMSFile is the source and TTMSFiles is the
-    ''' working copy that the lookups read.
+    ''' Both database paths sit beside the executable: TTMSFile is the source and TTMSCopyFile is
+    ''' the working copy that the lookups read.
     ''' </summary>
     Private Shared TTMSFile As String = (Application.StartupPath & "\TTMS_96.mdb")
-    Private Shared TTMSFiles As String = (Application.StartupPath & "\TTMSS.mdb")
+    Private Shared TTMSCopyFile As String = (Application.StartupPath & "\TTMSS.mdb")
     ''' <summary>
-    ''' ConnStr opens the source file and is used only by StandardOstanShahr. ConnStrs opens the
-    ''' copy, and GetForoushNum reuses it by replacing the copy's path with another file name.
+    ''' ConnStr opens the source file and is used only by StandardOstanShahr. CopyConnStr opens
+    ''' the copy, and GetForoushNum reuses it by replacing the copy's path with another file name.
     ''' </summary>
     Private Shared ConnStr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & TTMSFile & ";Persist Security Info=False;"
-    Private Shared ConnStrs As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & TTMSFiles & ";Persist Security Info=False;"
+    Private Shared CopyConnStr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & TTMSCopyFile & ";Persist Security Info=False;"
     ''' <summary>
     ''' This text is added to a combo list in place of items when the copy cannot be found or made.
     ''' </summary>
@@ -31,17 +31,17 @@ Public Class TTMS
     ''' that normalising fails, the copy is deleted, so later calls try again.
     ''' </summary>
     Public Shared Function Exists() As Boolean
-        Exists = IO.File.Exists(TTMSFiles)
+        Exists = IO.File.Exists(TTMSCopyFile)
         If Exists = False Then
             'TTMSS.mdb which is tien file to convert did not found, so take a copy of original file with extension mdb
             If IO.File.Exists(TTMSFile) = True Then
                 ' File.Copy does not overwrite, but this branch runs only when the copy is absent.
-                IO.File.Copy(TTMSFile, TTMSFiles)
+                IO.File.Copy(TTMSFile, TTMSCopyFile)
                 ' Normalisation runs only right after the copy is made. StandardOstanShahr calls
                 ' Exists again, but that inner call finds the copy and goes no further. A copy
                 ' that could not be normalised is deleted, so the next call makes it again.
                 Exists = StandardOstanShahr()
-                If Not Exists Then IO.File.Delete(TTMSFiles)
+                If Not Exists Then IO.File.Delete(TTMSCopyFile)
             End If
         End If
     End Function
@@ -53,7 +53,7 @@ Public Class TTMS
         Try
             cbObjects.Clear()
             If Exists() = True Then
-                Dim con As New OleDb.OleDbConnection(ConnStrs)
+                Dim con As New OleDb.OleDbConnection(CopyConnStr)
                 Dim cmd As New OleDb.OleDbCommand("", con)
                 con.Open()
                 Try
@@ -86,7 +86,7 @@ Public Class TTMS
     Public Shared Function GetKalaType(ByVal ID As Integer) As String
         Try
             If Exists() = True Then
-                Dim con As New OleDb.OleDbConnection(ConnStrs)
+                Dim con As New OleDb.OleDbConnection(CopyConnStr)
                 Dim cmd As New OleDb.OleDbCommand("", con)
                 con.Open()
                 Try
@@ -116,7 +116,7 @@ Public Class TTMS
     Public Shared Function GetKalaTypeIndex(ByVal ID As Integer) As Integer
         Try
             If Exists() = True Then
-                Dim con As New OleDb.OleDbConnection(ConnStrs)
+                Dim con As New OleDb.OleDbConnection(CopyConnStr)
                 Dim cmd As New OleDb.OleDbCommand("", con)
                 con.Open()
                 Try
@@ -147,7 +147,7 @@ Public Class TTMS
     Public Shared Function GetKalaTypeID(ByVal Title As String) As Long
         Try
             If Exists() = True Then
-                Dim con As New OleDb.OleDbConnection(ConnStrs)
+                Dim con As New OleDb.OleDbConnection(CopyConnStr)
                 Dim cmd As New OleDb.OleDbCommand("", con)
                 con.Open()
                 Try
@@ -177,7 +177,7 @@ Public Class TTMS
         Try
             cbObjects.Clear()
             If Exists() = True Then
-                Dim con As New OleDb.OleDbConnection(ConnStrs)
+                Dim con As New OleDb.OleDbConnection(CopyConnStr)
                 Dim cmd As New OleDb.OleDbCommand("", con)
                 con.Open()
                 Try
@@ -209,7 +209,7 @@ Public Class TTMS
         Try
             cbObjects.Clear()
             If Exists() = True Then
-                Dim con As New OleDb.OleDbConnection(ConnStrs)
+                Dim con As New OleDb.OleDbConnection(CopyConnStr)
                 Dim cmd As New OleDb.OleDbCommand("", con)
                 con.Open()
                 Try
@@ -253,7 +253,7 @@ Public Class TTMS
     Public Shared Function GetOstan(ByVal CityCode As Long) As String
         Try
             If Exists() = True Then
-                Dim con As New OleDb.OleDbConnection(ConnStrs)
+                Dim con As New OleDb.OleDbConnection(CopyConnStr)
                 Dim cmd As New OleDb.OleDbCommand("", con)
                 con.Open()
                 Try
@@ -292,7 +292,7 @@ Public Class TTMS
     Public Shared Function GetShahrOstan(ByVal CityCode As Long) As String
         Try
             If Exists() = True Then
-                Dim con As New OleDb.OleDbConnection(ConnStrs)
+                Dim con As New OleDb.OleDbConnection(CopyConnStr)
                 Dim cmd As New OleDb.OleDbCommand("", con)
                 con.Open()
                 Try
@@ -319,7 +319,7 @@ Public Class TTMS
     Public Shared Function GetShahr(ByVal CityCode As Long) As String
         Try
             If Exists() = True Then
-                Dim con As New OleDb.OleDbConnection(ConnStrs)
+                Dim con As New OleDb.OleDbConnection(CopyConnStr)
                 Dim cmd As New OleDb.OleDbCommand("", con)
                 con.Open()
                 Try
@@ -348,7 +348,7 @@ Public Class TTMS
     Public Shared Function GetShahrCode(ByVal CityName As String, ByVal OstanName As String) As Long
         Try
             If Exists() = True Then
-                Dim con As New OleDb.OleDbConnection(ConnStrs)
+                Dim con As New OleDb.OleDbConnection(CopyConnStr)
                 Dim cmd As New OleDb.OleDbCommand("", con)
                 con.Open()
                 Try
@@ -433,7 +433,7 @@ Public Class TTMS
     ''' </summary>
     Public Shared Function GetForoushNum(ByVal FileName As String) As Integer
         Try
-            Dim con As New OleDb.OleDbConnection(ConnStrs.Replace(TTMSFiles, FileName))
+            Dim con As New OleDb.OleDbConnection(CopyConnStr.Replace(TTMSCopyFile, FileName))
             Dim cmd As New OleDb.OleDbCommand("", con)
             con.Open()
             Try
@@ -460,7 +460,7 @@ Public Class TTMS
         Try
             cbObjects.Clear()
             If Exists() = True Then
-                Dim con As New OleDb.OleDbConnection(ConnStrs)
+                Dim con As New OleDb.OleDbConnection(CopyConnStr)
                 Dim cmd As New OleDb.OleDbCommand("", con)
                 con.Open()
                 Try
@@ -493,32 +493,32 @@ Public Class TTMS
             If Exists() = True Then
                 Dim con As New OleDb.OleDbConnection(ConnStr)
                 Dim cmd As New OleDb.OleDbCommand("", con)
-                Dim cons As New OleDb.OleDbConnection(ConnStrs)
-                Dim cmds As New OleDb.OleDbCommand("", cons)
+                Dim copyCon As New OleDb.OleDbConnection(CopyConnStr)
+                Dim copyCmd As New OleDb.OleDbCommand("", copyCon)
                 ' Both connections stay open together, because the reader walks the source while
                 ' each update runs on the copy.
                 con.Open()
                 Try
-                    cons.Open()
+                    copyCon.Open()
                     cmd.CommandText = "Select [Zone].[ShahrCode], [Zone].[OstanCode], [Zone].[Shahr], [Zone].[Ostan] from [Zone]"
                     Dim dr As OleDb.OleDbDataReader = cmd.ExecuteReader
                     While dr.Read
                         ' The codes are concatenated into the WHERE clause, while the names go in as
                         ' parameters.
-                        cmds.CommandText = "update [Zone] set [Zone].[Shahr]=?, [Zone].[Ostan]=? where [Zone].[ShahrCode]=" & dr.GetDecimal(0) & " AND [Zone].[OstanCode]=" & dr.GetInt32(1)
+                        copyCmd.CommandText = "update [Zone] set [Zone].[Shahr]=?, [Zone].[Ostan]=? where [Zone].[ShahrCode]=" & dr.GetDecimal(0) & " AND [Zone].[OstanCode]=" & dr.GetInt32(1)
                         ' The one command is reused for every row, so old parameters must be
                         ' cleared. Otherwise the positional markers would keep binding the first
                         ' row's names.
-                        cmds.Parameters.Clear()
-                        cmds.Parameters.AddWithValue("@Shahr", dr.GetString(2).StandardText().Replace("  ", " ").Replace("  ", " "))
-                        cmds.Parameters.AddWithValue("@Ostan", dr.GetString(3).StandardText().Replace("  ", " ").Replace("  ", " "))
+                        copyCmd.Parameters.Clear()
+                        copyCmd.Parameters.AddWithValue("@Shahr", dr.GetString(2).StandardText().Replace("  ", " ").Replace("  ", " "))
+                        copyCmd.Parameters.AddWithValue("@Ostan", dr.GetString(3).StandardText().Replace("  ", " ").Replace("  ", " "))
                         ' A row with no counterpart in the copy updates nothing and raises no error.
-                        cmds.ExecuteNonQuery()
+                        copyCmd.ExecuteNonQuery()
                     End While
                     Return True
                 Finally
                     con.Close()
-                    cons.Close()
+                    copyCon.Close()
                 End Try
             Else
                 Return False
