@@ -33,7 +33,7 @@ Public Class AzTblBox
     ''' Shared by all instances: Show(dt, msg) stores the table here and every later ShowDialog
     ''' binds the grid to it, so a table stays bound until another one is assigned.
     ''' </summary>
-    Private Shared mydt As DataTable
+    Private Shared GridTable As DataTable
 
     ''' <summary>
     ''' The base handler computes the hit test first, and only results of client or nowhere (0) are
@@ -114,7 +114,7 @@ Public Class AzTblBox
     ''' disposing the form.
     ''' </summary>
     Public Shadows Function ShowDialog(ByVal msg As String, ByVal Title As String, ByVal Buttons As System.Windows.Forms.MessageBoxButtons, ByVal icon As MessageBoxIcon, ByVal DefaultButton As MessageBoxDefaultButton, ByVal Options As MessageBoxOptions, ByVal RTL As RightToLeft, ByVal UseRtf As Boolean, ByVal ShowRepeatAnswer As Boolean) As System.Windows.Forms.DialogResult
-        grdMain.DataSource = mydt
+        grdMain.DataSource = GridTable
         grdMain.ShowRowHeaderColumn = False
 
         ' Prefixes a carriage return, giving a blank first line, and turns each CRLF into a single
@@ -122,7 +122,6 @@ Public Class AzTblBox
         msg = vbCr + msg.Replace(vbCrLf, vbCr)
         _Buttons = Buttons
         _DefaultButton = DefaultButton
-        Me.Owner = Owner
 
         lblMsg.RightToLeft = RTL
         lblTemp.RightToLeft = RTL
@@ -147,17 +146,16 @@ Public Class AzTblBox
             ' Every position below is read from lblMsg.Text after each assignment, so the offsets
             ' match what Select expects.
             lblMsg.Text = msg
-            Dim i, j() As Integer
-            Dim k(), l() As Integer
-            Dim m(), n() As Integer
-            Dim p(), q() As Integer
-            Dim ii As Integer
-            Dim jj As Integer
-            Dim kk As Integer
-            Dim ll As Integer
-            Dim mm() As Integer
-            Dim mystart As Integer
-            Dim myEnd As Integer
+            Dim i, aStart() As Integer
+            Dim aEnd(), aStartGrn() As Integer
+            Dim aEndGrn(), aStartBlu() As Integer
+            Dim aEndBlu(), aStartB() As Integer
+            Dim Count As Integer
+            Dim CountGrn As Integer
+            Dim CountBlu As Integer
+            Dim CountB As Integer
+            Dim aEndB() As Integer
+            Dim j As Integer
 
             ' The pass order RED, GRN, BLU, B matters: each pass removes its own tags from the
             ' live text and corrects the spans of every earlier kind, so spans collected earlier
@@ -165,122 +163,109 @@ Public Class AzTblBox
             i = lblMsg.Text.IndexOf("<RED>")
             ' An upper bound of MaxMsgTags gives 51 slots, enough for the at most 50 pairs the
             ' loop admits.
-            ReDim j(MaxMsgTags), k(MaxMsgTags)
-            Dim tmps As String
-            ii = 0
+            ReDim aStart(MaxMsgTags), aEnd(MaxMsgTags)
+            Count = 0
 
             ' Pairs are matched first to first: the earliest opening tag with the first closing
             ' tag after it.
-            While i >= 0 And ii < MaxMsgTags
-                myEnd = lblMsg.Text.IndexOf("</RED>", i)
+            While i >= 0 And Count < MaxMsgTags
+                j = lblMsg.Text.IndexOf("</RED>", i)
                 ' IndexOf returns -1 when no closing tag follows, which ends this pass and leaves
                 ' that opening tag and any later ones as text.
-                If myEnd <= i Then
+                If j <= i Then
                     Exit While
                 End If
                 ' Cuts both tags and keeps the inner text: for "ab<RED>xyz</RED>c", i = 2 and
-                ' myEnd = 10, giving "abxyzc" and a span at start 2 with length 10 - 2 - 5 = 3.
-                tmps = lblMsg.Text.Substring(0, i) + lblMsg.Text.Substring(i + 5, myEnd - i - 5) + lblMsg.Text.Substring(myEnd + 6)
-                lblMsg.Text = tmps
-                j(ii) = i
-                k(ii) = myEnd - i - 5
+                ' j = 10, giving "abxyzc" and a span at start 2 with length 10 - 2 - 5 = 3.
+                lblMsg.Text = lblMsg.Text.Substring(0, i) + lblMsg.Text.Substring(i + 5, j - i - 5) + lblMsg.Text.Substring(j + 6)
+                aStart(Count) = i
+                aEnd(Count) = j - i - 5
                 i = lblMsg.Text.IndexOf("<RED>")
-                ii = ii + 1
+                Count = Count + 1
             End While
 
             i = lblMsg.Text.IndexOf("<GRN>")
-            ReDim l(MaxMsgTags), m(MaxMsgTags)
-            jj = 0
-            While i >= 0 And jj < MaxMsgTags
-                myEnd = lblMsg.Text.IndexOf("</GRN>", i)
-                If myEnd <= i Then
+            ReDim aStartGrn(MaxMsgTags), aEndGrn(MaxMsgTags)
+            CountGrn = 0
+            While i >= 0 And CountGrn < MaxMsgTags
+                j = lblMsg.Text.IndexOf("</GRN>", i)
+                If j <= i Then
                     Exit While
                 End If
-                tmps = lblMsg.Text.Substring(0, i) + lblMsg.Text.Substring(i + 5, myEnd - i - 5) + lblMsg.Text.Substring(myEnd + 6)
-                lblMsg.Text = tmps
-                l(jj) = i
-                m(jj) = myEnd - i - 5
+                lblMsg.Text = lblMsg.Text.Substring(0, i) + lblMsg.Text.Substring(i + 5, j - i - 5) + lblMsg.Text.Substring(j + 6)
+                aStartGrn(CountGrn) = i
+                aEndGrn(CountGrn) = j - i - 5
                 ' <GRN> is 2 + 3 characters long, hence TagLen 3; the red spans were measured in
                 ' text that still held these tags.
-                CorrectIndexes(j, k, ii, i, myEnd, 3) ' Corroct <RED> positions 
+                CorrectIndexes(aStart, aEnd, Count, i, j, 3) ' Correct <RED> positions 
                 i = lblMsg.Text.IndexOf("<GRN>")
-                jj = jj + 1
+                CountGrn = CountGrn + 1
             End While
 
             i = lblMsg.Text.IndexOf("<BLU>")
-            ReDim n(MaxMsgTags), p(MaxMsgTags)
-            kk = 0
-            While i >= 0 And kk < MaxMsgTags
-                myEnd = lblMsg.Text.IndexOf("</BLU>", i)
-                If myEnd <= i Then
+            ReDim aStartBlu(MaxMsgTags), aEndBlu(MaxMsgTags)
+            CountBlu = 0
+            While i >= 0 And CountBlu < MaxMsgTags
+                j = lblMsg.Text.IndexOf("</BLU>", i)
+                If j <= i Then
                     Exit While
                 End If
-                tmps = lblMsg.Text.Substring(0, i) + lblMsg.Text.Substring(i + 5, myEnd - i - 5) + lblMsg.Text.Substring(myEnd + 6)
-                lblMsg.Text = tmps
-                n(kk) = i
-                p(kk) = myEnd - i - 5
+                lblMsg.Text = lblMsg.Text.Substring(0, i) + lblMsg.Text.Substring(i + 5, j - i - 5) + lblMsg.Text.Substring(j + 6)
+                aStartBlu(CountBlu) = i
+                aEndBlu(CountBlu) = j - i - 5
                 ' Each blue pair corrects both earlier kinds, red first and then green.
-                CorrectIndexes(j, k, ii, i, myEnd, 3) ' Corroct <RED> positions 
-                CorrectIndexes(l, m, jj, i, myEnd, 3) ' Corroct <GRN> positions 
+                CorrectIndexes(aStart, aEnd, Count, i, j, 3) ' Correct <RED> positions 
+                CorrectIndexes(aStartGrn, aEndGrn, CountGrn, i, j, 3) ' Correct <GRN> positions 
                 i = lblMsg.Text.IndexOf("<BLU>")
-                kk = kk + 1
+                CountBlu = CountBlu + 1
             End While
 
             i = lblMsg.Text.IndexOf("<B>")
-            ReDim q(MaxMsgTags), mm(MaxMsgTags)
-            ll = 0
-            While i >= 0 And ll < MaxMsgTags
-                myEnd = lblMsg.Text.IndexOf("</B>", i)
-                If myEnd <= i Then
+            ReDim aStartB(MaxMsgTags), aEndB(MaxMsgTags)
+            CountB = 0
+            While i >= 0 And CountB < MaxMsgTags
+                j = lblMsg.Text.IndexOf("</B>", i)
+                If j <= i Then
                     Exit While
                 End If
                 ' <B> and </B> are 3 and 4 characters long, so TagLen is 1 in this pass.
-                tmps = lblMsg.Text.Substring(0, i) + lblMsg.Text.Substring(i + 3, myEnd - i - 3) + lblMsg.Text.Substring(myEnd + 4)
-                lblMsg.Text = tmps
-                q(ll) = i
-                mm(ll) = myEnd - i - 3
-                CorrectIndexes(j, k, ii, i, myEnd, 1) ' Corroct <RED> positions 
-                CorrectIndexes(l, m, jj, i, myEnd, 1) ' Corroct <GRN> positions 
-                CorrectIndexes(n, p, kk, i, myEnd, 1) ' Corroct <BLU> positions 
+                lblMsg.Text = lblMsg.Text.Substring(0, i) + lblMsg.Text.Substring(i + 3, j - i - 3) + lblMsg.Text.Substring(j + 4)
+                aStartB(CountB) = i
+                aEndB(CountB) = j - i - 3
+                CorrectIndexes(aStart, aEnd, Count, i, j, 1) ' Correct <RED> positions 
+                CorrectIndexes(aStartGrn, aEndGrn, CountGrn, i, j, 1) ' Correct <GRN> positions 
+                CorrectIndexes(aStartBlu, aEndBlu, CountBlu, i, j, 1) ' Correct <BLU> positions 
                 i = lblMsg.Text.IndexOf("<B>")
-                ll = ll + 1
+                CountB = CountB + 1
             End While
 
             ' Formatting is applied only after all tags are gone, so the stored spans refer to the
             ' final text; each loop walks its spans from last to first.
-            While ii > 0
-                ii = ii - 1
-                mystart = j(ii)
-                myEnd = k(ii)
-                lblMsg.Select(mystart, myEnd)
+            While Count > 0
+                Count = Count - 1
+                lblMsg.Select(aStart(Count), aEnd(Count))
                 lblMsg.SelectionColor = Color.DarkRed
                 ' Clears the selection so no text is left highlighted when the dialog appears.
                 lblMsg.Select(0, 0)
             End While
 
-            While jj > 0 ' Select <GRN> sections
-                jj = jj - 1
-                mystart = l(jj)
-                myEnd = m(jj)
-                lblMsg.Select(mystart, myEnd)
+            While CountGrn > 0 ' Select <GRN> sections
+                CountGrn = CountGrn - 1
+                lblMsg.Select(aStartGrn(CountGrn), aEndGrn(CountGrn))
                 lblMsg.SelectionColor = Color.DarkGreen
                 lblMsg.Select(0, 0)
             End While
 
-            While kk > 0 ' Select <BLU> sections (DodgerBlue= Light Blue)
-                kk = kk - 1
-                mystart = n(kk)
-                myEnd = p(kk)
-                lblMsg.Select(mystart, myEnd)
+            While CountBlu > 0 ' Select <BLU> sections (DodgerBlue= Light Blue)
+                CountBlu = CountBlu - 1
+                lblMsg.Select(aStartBlu(CountBlu), aEndBlu(CountBlu))
                 lblMsg.SelectionColor = Color.DodgerBlue
                 lblMsg.Select(0, 0)
             End While
 
-            While ll > 0
-                ll = ll - 1
-                mystart = q(ll)
-                myEnd = mm(ll)
-                lblMsg.Select(mystart, myEnd)
+            While CountB > 0
+                CountB = CountB - 1
+                lblMsg.Select(aStartB(CountB), aEndB(CountB))
                 ' Each span gets a new bold Font built from the control's own family and size.
                 lblMsg.SelectionFont = New Font(lblMsg.Font.FontFamily, lblMsg.Font.Size, FontStyle.Bold)
                 lblMsg.Select(0, 0)
@@ -520,7 +505,7 @@ Public Class AzTblBox
 
     Public Shared Shadows Function Show(ByVal dt as DataTable, ByVal msg As String) As System.Windows.Forms.DialogResult
         ' Set before the form exists because ShowDialog binds the grid from this shared field.
-        mydt = dt
+        GridTable = dt
         Return Show(msg, "دقت نمایید", RightToLeft.Yes, False)
     End Function
 
@@ -630,11 +615,11 @@ Public Class AzTblBox
     End Sub
 
     Private Sub AzTblBox_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
-        ' Keeps btnClose 15 pixels from the form's right edge unless IChanging is set.
-        If Not IChanging Then btnClose.Left = Me.Width - btnClose.Width - 15
+        ' Keeps btnClose 15 pixels from the form's right edge unless Resizing is set.
+        If Not Resizing Then btnClose.Left = Me.Width - btnClose.Width - 15
     End Sub
 
-    Private IChanging As Boolean = False
+    Private Resizing As Boolean = False
 
     Private Sub btnExcel_Click(sender As Object, e As EventArgs) Handles btnExcel.Click
 
