@@ -32,7 +32,7 @@ Public Class AzMsgBox
     ''' Set while the form is being resized from the hidden label, so the size handlers do not react
     ''' to that resize.
     ''' </summary>
-    Private IChanging As Boolean = False
+    Private Resizing As Boolean = False
 
     ''' <summary>
     ''' The base handler computes the hit-test first. When it reports the client area or nowhere
@@ -149,7 +149,6 @@ Public Class AzMsgBox
 
         _Buttons = Buttons
         _DefaultButton = DefaultButton
-        Me.Owner = Owner
         lblMsg.RightToLeft = RTL
         lblTemp.RightToLeft = RTL
         ' Hidden and disabled unless the caller asks for the box.
@@ -427,7 +426,6 @@ Public Class AzMsgBox
         Dim Res = Me.ShowDialog
         ' The form is disposed as soon as the dialog returns, so an instance serves a single call.
         Me.Dispose()
-        cbRepeatAnswer.Checked = cbRepeatAnswer.Checked
         Return Res
     End Function
 
@@ -461,10 +459,10 @@ Public Class AzMsgBox
     ''' the repeat-answer box is shown, and on return it holds whether the user ticked it.
     ''' </summary>
     Public Overloads Shared Function Show(ByVal msg As String, ByVal Title As String, ByVal Buttons As MessageBoxButtons, ByVal icon As MessageBoxIcon, ByVal DefaultButton As MessageBoxDefaultButton, ByVal Options As MessageBoxOptions, ByVal RTL As RightToLeft, UseRtf As Boolean, ByRef ShowRepeatAnswer As Boolean) As DialogResult
-        Dim MsgBox = New AzMsgBox()
-        Dim result As DialogResult = MsgBox.ShowDialog(msg, Title, Buttons, icon, DefaultButton, Options, RTL, UseRtf, ShowRepeatAnswer)
-        ShowRepeatAnswer = MsgBox.RepeatAnswerCheched
-        MsgBox.Dispose()
+        Dim Box As New AzMsgBox()
+        Dim result As DialogResult = Box.ShowDialog(msg, Title, Buttons, icon, DefaultButton, Options, RTL, UseRtf, ShowRepeatAnswer)
+        ShowRepeatAnswer = Box.RepeatAnswerCheched
+        Box.Dispose()
         Return result
     End Function
 
@@ -572,15 +570,15 @@ Public Class AzMsgBox
     ''' <summary>
     ''' The hidden label auto-sizes to the text and the form follows it: height = label height × 1.1
     ''' + 160, width = label width + 400. Example: a 451×90 label gives height CInt(259) = 259 and
-    ''' width 851, which the form's 800×600 MaximumSize clamps to 800. IChanging keeps the
+    ''' width 851, which the form's 800×600 MaximumSize clamps to 800. Resizing keeps the
     ''' SizeChanged handler from moving btnClose during these changes.
     ''' </summary>
     Private Sub lblTemp_ClientSizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblTemp.ClientSizeChanged
-        If Not IChanging AndAlso Me.Height <> lblTemp.ClientSize.Height + 160 Then
-            IChanging = True
+        If Not Resizing AndAlso Me.Height <> lblTemp.ClientSize.Height + 160 Then
+            Resizing = True
             Me.Height = CInt(lblTemp.ClientSize.Height * 1.1 + 160)
             Me.Width = lblTemp.ClientSize.Width + 400
-            IChanging = False
+            Resizing = False
         End If
 
     End Sub
@@ -695,7 +693,7 @@ Public Class AzMsgBox
     Private Sub AzMsgBox_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
         ' Places the close button 30 pixels in from the form's right edge, except during the
         ' label-driven resize.
-        If Not IChanging Then btnClose.Left = Me.Width - btnClose.Width - 30
+        If Not Resizing Then btnClose.Left = Me.Width - btnClose.Width - 30
     End Sub
     Private Sub btnExitApplication_Click(sender As Object, e As EventArgs) Handles btnExitApplication.Click
         ' Only a click made while Shift is held does anything. It ends the whole process at once
