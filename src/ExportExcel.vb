@@ -6,10 +6,8 @@
 ' shown. After the Excel path the passed table has been cleared and disposed, so callers must not
 ' reuse it.
 Imports System.Data
-Imports System.Globalization
 Imports System.IO
 Imports System.Text
-Imports System.Threading
 Imports System.Windows.Forms
 Imports System.Xml
 Imports NPOI.HSSF.UserModel
@@ -66,11 +64,10 @@ Public Class ExportExcel
         Return True
     End Function
     Private Shared Function ExportExcel(ByVal FileName As String, ByVal dt As DataTable) As Boolean
-        Dim ExcelDataTable As DataTable = dt
         Dim Result As Boolean = True
-        If ExcelDataTable Is Nothing Then Return False
+        If dt Is Nothing Then Return False
         Dim workbook As IWorkbook = Nothing
-        WaitMessage.Show("در حال ایجاد فایل " & Chr(13) & FileName, "")
+        WaitMessage.Show("در حال ایجاد فایل " & vbCr & FileName, "")
         Try
             ' Only a .xls extension gives the binary HSSF format; any other name, such as one the
             ' user typed ending in .xlsx, gets an XSSF workbook.
@@ -103,46 +100,40 @@ Public Class ExportExcel
             ' creating the headers of table
             Dim rowIndex As Integer = 0
             Dim row As IRow = Sheet.CreateRow(rowIndex)
-            For Colindex = 0 To ExcelDataTable.Columns.Count - 1
+            For Colindex = 0 To dt.Columns.Count - 1
                 Dim cell As ICell = row.CreateCell(Colindex)
                 cell.CellStyle = StyleTitle
-                cell.SetCellValue(ExcelDataTable.Columns(Colindex).ColumnName)
+                cell.SetCellValue(dt.Columns(Colindex).ColumnName)
             Next
             Dim StyleNumber As ICellStyle = workbook.CreateCellStyle()
             Dim dataFormat As IDataFormat = workbook.CreateDataFormat()
-            Dim fistr As NumberFormatInfo = Thread.CurrentThread.CurrentCulture.NumberFormat
             ' Excel format codes always take "," for grouping, whatever the culture, and Excel shows
             ' its own separator: 1234.5 shows 1,234.5, -1234.5 shows a red (1,234.5) and zero 0.
             StyleNumber.DataFormat = dataFormat.GetFormat("#,#0.##;[RED](#,#0.##);0")
-            fistr = Nothing
             StyleNumber.SetFont(FontText)
             Dim StyleDate As ICellStyle = workbook.CreateCellStyle()
-            Dim fistrDate As NumberFormatInfo = Thread.CurrentThread.CurrentCulture.NumberFormat
             StyleDate.DataFormat = dataFormat.GetFormat("yyyy-M-d H:mm")
             ' creating data rows
-            For i As Integer = 0 To ExcelDataTable.Rows.Count - 1
+            For i As Integer = 0 To dt.Rows.Count - 1
 
                 ' Row 0 holds the headers, so table row i goes to sheet row i + 1.
                 Dim dataRow As IRow = Sheet.CreateRow(i + 1)
-                For j As Integer = 0 To ExcelDataTable.Columns.Count - 1
+                For j As Integer = 0 To dt.Columns.Count - 1
                     Dim cell As ICell = dataRow.CreateCell(j)
                     cell.CellStyle = StyleText
                     ' Every cell is first written as text; the decimal and date checks below
                     ' overwrite value and style only for non-null cells of those column types, so
                     ' DBNull values stay as text.
-                    cell.SetCellValue(Language.StandardTextPer(ExcelDataTable.Rows(i)(j).ToString, False))
-                    cell.CellStyle = StyleText
+                    cell.SetCellValue(Language.StandardTextPer(dt.Rows(i)(j).ToString, False))
 
-                    If ExcelDataTable.Columns(j).DataType Is GetType(Decimal) AndAlso Not IsDBNull(ExcelDataTable.Rows(i)(j)) Then
+                    If dt.Columns(j).DataType Is GetType(Decimal) AndAlso Not IsDBNull(dt.Rows(i)(j)) Then
                         cell.CellStyle = StyleNumber
-                        cell.SetCellValue(CDbl(ExcelDataTable.Rows(i)(j)))
-                        cell.CellStyle = StyleNumber
+                        cell.SetCellValue(CDbl(dt.Rows(i)(j)))
                     End If
 
-                    If ExcelDataTable.Columns(j).DataType Is GetType(DateTime) AndAlso Not IsDBNull(ExcelDataTable.Rows(i)(j)) Then
+                    If dt.Columns(j).DataType Is GetType(DateTime) AndAlso Not IsDBNull(dt.Rows(i)(j)) Then
                         cell.CellStyle = StyleDate
-                        cell.SetCellValue(CDate(ExcelDataTable.Rows(i)(j)))
-                        cell.CellStyle = StyleDate
+                        cell.SetCellValue(CDate(dt.Rows(i)(j)))
                     End If
                 Next
             Next
@@ -162,12 +153,11 @@ Public Class ExportExcel
             workbook.Dispose()
             workbook = Nothing
 
-            ' ExcelDataTable is the same object as the caller's dt, so this empties and disposes
-            ' the caller's table whether or not the write succeeded.
-            ExcelDataTable.Clear()
-            ExcelDataTable.Columns.Clear()
-            ExcelDataTable.Dispose()
-            ExcelDataTable = Nothing
+            ' dt is the caller's own table, so this empties and disposes it whether or not the
+            ' write succeeded.
+            dt.Clear()
+            dt.Columns.Clear()
+            dt.Dispose()
             ' Runs in Finally so the wait message closes after both success and error.
             WaitMessage.Hide()
         End Try
