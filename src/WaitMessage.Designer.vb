@@ -22,7 +22,7 @@ Partial Class WaitMessage
     Me.lblText = New System.Windows.Forms.Label()
     Me.lblLatin = New System.Windows.Forms.Label()
     Me.btnCancel = New System.Windows.Forms.Button()
-    Me.RadProgressBar1 = New System.Windows.Forms.ProgressBar()
+    Me.ProgressBar1 = New System.Windows.Forms.ProgressBar()
     Me.Label1 = New System.Windows.Forms.Label()
     Me.SuspendLayout()
     '
@@ -68,20 +68,20 @@ Partial Class WaitMessage
     Me.btnCancel.TabIndex = 9
     Me.btnCancel.UseVisualStyleBackColor = False
     '
-    'RadProgressBar1
+    'ProgressBar1
     '
-    Me.RadProgressBar1.BackColor = System.Drawing.Color.FromArgb(CType(CType(180, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(220, Byte), Integer))
-    Me.RadProgressBar1.Dock = System.Windows.Forms.DockStyle.Bottom
-    Me.RadProgressBar1.Font = New System.Drawing.Font("Segoe UI", 14.25!, System.Drawing.FontStyle.Bold)
-    Me.RadProgressBar1.ForeColor = System.Drawing.Color.Navy
-    Me.RadProgressBar1.Location = New System.Drawing.Point(2, 95)
-    Me.RadProgressBar1.Name = "RadProgressBar1"
-    Me.RadProgressBar1.Size = New System.Drawing.Size(683, 5)
-    Me.RadProgressBar1.Step = 1
-    Me.RadProgressBar1.Style = System.Windows.Forms.ProgressBarStyle.Continuous
-    Me.RadProgressBar1.TabIndex = 10
-    Me.RadProgressBar1.Text = "لطفاً صبر كنيد"
-    Me.RadProgressBar1.Value = 100
+    Me.ProgressBar1.BackColor = System.Drawing.Color.FromArgb(CType(CType(180, Byte), Integer), CType(CType(200, Byte), Integer), CType(CType(220, Byte), Integer))
+    Me.ProgressBar1.Dock = System.Windows.Forms.DockStyle.Bottom
+    Me.ProgressBar1.Font = New System.Drawing.Font("Segoe UI", 14.25!, System.Drawing.FontStyle.Bold)
+    Me.ProgressBar1.ForeColor = System.Drawing.Color.Navy
+    Me.ProgressBar1.Location = New System.Drawing.Point(2, 95)
+    Me.ProgressBar1.Name = "ProgressBar1"
+    Me.ProgressBar1.Size = New System.Drawing.Size(683, 5)
+    Me.ProgressBar1.Step = 1
+    Me.ProgressBar1.Style = System.Windows.Forms.ProgressBarStyle.Continuous
+    Me.ProgressBar1.TabIndex = 10
+    Me.ProgressBar1.Text = "لطفاً صبر كنيد"
+    Me.ProgressBar1.Value = 100
     '
     'Label1
     '
@@ -108,7 +108,7 @@ Partial Class WaitMessage
     Me.Controls.Add(Me.btnCancel)
     Me.Controls.Add(Me.lblText)
     Me.Controls.Add(Me.lblLatin)
-    Me.Controls.Add(Me.RadProgressBar1)
+    Me.Controls.Add(Me.ProgressBar1)
     Me.Controls.Add(Me.Label1)
     Me.Font = New System.Drawing.Font("Segoe UI", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(178, Byte))
     Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
@@ -128,6 +128,6 @@ Partial Class WaitMessage
   Friend WithEvents lblText As Label
   Friend WithEvents lblLatin As Label
   Friend WithEvents btnCancel As Button
-  Friend WithEvents RadProgressBar1 As ProgressBar
+  Friend WithEvents ProgressBar1 As ProgressBar
   Friend WithEvents Label1 As Label
 End Class

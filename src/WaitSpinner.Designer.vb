@@ -27,7 +27,7 @@ Partial Class WaitSpinner
         '
         Me.PictureBox1.BackColor = System.Drawing.Color.Transparent
         Me.PictureBox1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.PictureBox1.Image = My.Resources.Resources._03_19_26_213_512__3_
+        Me.PictureBox1.Image = My.Resources.Resources.Spinner
         Me.PictureBox1.ImageLocation = String.Empty
         Me.PictureBox1.Location = New System.Drawing.Point(0, 0)
         Me.PictureBox1.Name = "PictureBox1"

@@ -54,9 +54,9 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property _03_19_26_213_512__3_() As Global.System.Drawing.Bitmap
+        Friend ReadOnly Property Spinner() As Global.System.Drawing.Bitmap
             Get
-                Return GetBitmap("_03_19_26_213_512__3_")
+                Return GetBitmap("Spinner")
             End Get
         End Property
     End Module
